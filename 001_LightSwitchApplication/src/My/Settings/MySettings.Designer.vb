@@ -21,6 +21,16 @@ Namespace My.Settings
                 Return defaultInstance
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Host=localhost;Database=northwind;Username=northwind;Password=northwind")>  _
+        Public ReadOnly Property NorthwindData() As String
+            Get
+                Return CType(Me("NorthwindData"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
