@@ -35,7 +35,7 @@ Namespace Implementation
                     While reader.Read()
                         rows.Add(New Product With {
                             .ProductID = reader.GetInt32(0),
-                            .ProductName = reader.GetFieldValue(Of String)(1),
+                            .ProductName = reader.GetString(1),
                             .SupplierID = reader.GetFieldValue(Of Integer?)(2),
                             .CategoryID = reader.GetFieldValue(Of Integer?)(3),
                             .QuantityPerUnit = If(reader.IsDBNull(4), Nothing, reader.GetString(4)),
