@@ -91,7 +91,7 @@ Public Class NorthwindData
     <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.LightSwitch.BuildTasks.CodeGen", "10.0.0.0")> <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Public ReadOnly Property Products() As Global.Microsoft.LightSwitch.Framework.EntitySet(Of Product)
         Get
-            Return Global.Microsoft.LightSwitch.Details.Framework.Base.DataServiceDetails(Of NorthwindData, NorthwindData.DetailsClass).GetValue(Of Product)(Me, NorthwindData.DetailsClass.PropertySetProperties.Products)
+            Return Global.Microsoft.LightSwitch.Details.Framework.Base.DataServiceDetails(Of NorthwindData, NorthwindData.DetailsClass).GetValue(Of Global.Microsoft.LightSwitch.Framework.EntitySet(Of Product))(Me, NorthwindData.DetailsClass.PropertySetProperties.Products)
         End Get
     End Property
 

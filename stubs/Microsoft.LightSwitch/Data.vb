@@ -255,12 +255,12 @@ Namespace Microsoft.LightSwitch.Details.Framework.Base
         End Property
 
         ''' <summary>The service's entity set, made on first use.</summary>
-        Public Shared Function GetValue(Of E As EntityObject)(service As S, entry As DataServiceEntitySetProperty(Of S, D, E).Entry) As EntitySet(Of E)
-            Return entry.GetValue(service.Details, Function() New EntitySet(Of E)(service, entry.Name))
+        Public Shared Function GetValue(Of T As EntitySet)(service As S, entry As IEntitySetEntry(Of S)) As T
+            Return DirectCast(entry.GetSet(service), T)
         End Function
 
         Friend Function EntitySetOf(Of E As EntityObject)() As EntitySet(Of E)
-            Return GetValue(Of E)(Service, DataServiceEntitySetProperty(Of S, D, E).ForEntity)
+            Return GetValue(Of EntitySet(Of E))(Service, DataServiceEntitySetProperty(Of S, D, E).ForEntity)
         End Function
     End Class
 
@@ -301,12 +301,23 @@ Namespace Microsoft.LightSwitch.Details.Framework
         Public Shadows Class Entry
             Inherits DetailsItem(Of D, DataServiceEntitySetProperty(Of S, D, E), EntitySet(Of E)).Entry
 
+            Implements IEntitySetEntry(Of S)
+
             Public Sub New(name As String, stub As DetailsStub(Of D, Data))
                 MyBase.New(name, stub)
                 ForEntity = Me
             End Sub
+
+            Public Function GetSet(service As S) As EntitySet Implements IEntitySetEntry(Of S).GetSet
+                Return GetValue(service.Details, Function() New EntitySet(Of E)(service, Name))
+            End Function
         End Class
     End Class
+
+    ''' <summary>An entry that names one entity set of a service of type S.</summary>
+    Public Interface IEntitySetEntry(Of S)
+        Function GetSet(service As S) As EntitySet
+    End Interface
 
     Public Class CreateScalarQueryMethod(Of S As DataService(Of S, D), D As {DataServiceDetails(Of S, D), New}, E As EntityObject)
         Inherits DetailsItem(Of D, CreateScalarQueryMethod(Of S, D, E), Object)
