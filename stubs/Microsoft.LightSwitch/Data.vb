@@ -300,7 +300,6 @@ Namespace Microsoft.LightSwitch.Details.Framework
 
         Public Shadows Class Entry
             Inherits DetailsItem(Of D, DataServiceEntitySetProperty(Of S, D, E), EntitySet(Of E)).Entry
-
             Implements IEntitySetEntry(Of S)
 
             Public Sub New(name As String, stub As DetailsStub(Of D, Data))
