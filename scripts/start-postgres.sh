@@ -10,4 +10,4 @@ as_postgres() { runuser -u postgres -- psql -v ON_ERROR_STOP=1 -tAc "$1"; }
 [ "$(as_postgres "SELECT 1 FROM pg_database WHERE datname = 'northwind'")" = 1 ] ||
   as_postgres "CREATE DATABASE northwind OWNER northwind"
 PGPASSWORD=northwind PGOPTIONS="-c client_min_messages=warning" psql -q -v ON_ERROR_STOP=1 -h localhost -U northwind -d northwind \
-  -f 001_LightSwitchApplication/src/Schema.sql
+  -f Server/Schema.sql
