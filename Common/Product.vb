@@ -258,9 +258,7 @@ Public NotInheritable Class Product
         Private Shared Function __Product_AllowSaveWithErrors(e As Product) As Boolean
             ' This always returns False for every product, whatever its state or validation
             ' results.
-            Dim allowSave As Boolean = False
-
-            Return allowSave
+            Return False
         End Function
 
         <DebuggerBrowsable(DebuggerBrowsableState.Never)>
@@ -444,9 +442,7 @@ Public NotInheritable Class Product
             Private Shared Function _ProductID_ComputeIsReadOnly(e As Product) As Boolean
                 ' Always False, so ProductID is never reported as read-only by this check. Its
                 ' lack of a setter is expressed separately by the Nothing in the entry.
-                Dim isReadOnly As Boolean = False
-
-                Return isReadOnly
+                Return False
             End Function
 
             ''' <summary>
@@ -492,9 +488,7 @@ Public NotInheritable Class Product
             Private Shared Function _ProductName_ComputeIsReadOnly(e As Product) As Boolean
                 ' Always False, so ProductName stays editable in every product state. The same
                 ' holds for every other property's read-only check below.
-                Dim isReadOnly As Boolean = False
-
-                Return isReadOnly
+                Return False
             End Function
 
             ''' <summary>
@@ -543,9 +537,7 @@ Public NotInheritable Class Product
             End Sub
 
             Private Shared Function _SupplierID_ComputeIsReadOnly(e As Product) As Boolean
-                Dim isReadOnly As Boolean = False
-
-                Return isReadOnly
+                Return False
             End Function
 
             ''' <summary>
@@ -589,9 +581,7 @@ Public NotInheritable Class Product
             End Sub
 
             Private Shared Function _CategoryID_ComputeIsReadOnly(e As Product) As Boolean
-                Dim isReadOnly As Boolean = False
-
-                Return isReadOnly
+                Return False
             End Function
 
             ''' <summary>
@@ -635,9 +625,7 @@ Public NotInheritable Class Product
             End Sub
 
             Private Shared Function _QuantityPerUnit_ComputeIsReadOnly(e As Product) As Boolean
-                Dim isReadOnly As Boolean = False
-
-                Return isReadOnly
+                Return False
             End Function
 
             Private Shared Sub _QuantityPerUnit_Validate(e As Product, _
@@ -677,9 +665,7 @@ Public NotInheritable Class Product
             End Sub
 
             Private Shared Function _UnitPrice_ComputeIsReadOnly(e As Product) As Boolean
-                Dim isReadOnly As Boolean = False
-
-                Return isReadOnly
+                Return False
             End Function
 
             ''' <summary>
@@ -722,9 +708,7 @@ Public NotInheritable Class Product
             End Sub
 
             Private Shared Function _UnitsInStock_ComputeIsReadOnly(e As Product) As Boolean
-                Dim isReadOnly As Boolean = False
-
-                Return isReadOnly
+                Return False
             End Function
 
             ''' <summary>
@@ -767,9 +751,7 @@ Public NotInheritable Class Product
             End Sub
 
             Private Shared Function _UnitsOnOrder_ComputeIsReadOnly(e As Product) As Boolean
-                Dim isReadOnly As Boolean = False
-
-                Return isReadOnly
+                Return False
             End Function
 
             ''' <summary>
@@ -812,9 +794,7 @@ Public NotInheritable Class Product
             End Sub
 
             Private Shared Function _ReorderLevel_ComputeIsReadOnly(e As Product) As Boolean
-                Dim isReadOnly As Boolean = False
-
-                Return isReadOnly
+                Return False
             End Function
 
             ''' <summary>
@@ -857,9 +837,7 @@ Public NotInheritable Class Product
             End Sub
 
             Private Shared Function _Discontinued_ComputeIsReadOnly(e As Product) As Boolean
-                Dim isReadOnly As Boolean = False
-
-                Return isReadOnly
+                Return False
             End Function
 
             ''' <summary>

@@ -115,26 +115,22 @@ Public NotInheritable Class NorthwindDataService
         ''' </summary>
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Private Shared Function __Products_CanInsert(ByVal d As NorthwindDataService) As Boolean
-            Dim r As Boolean = true
-            Return r
+            Return True
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Private Shared Function __Products_CanUpdate(ByVal d As NorthwindDataService) As Boolean
-            Dim r As Boolean = true
-            Return r
+            Return True
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Private Shared Function __Products_CanDelete(ByVal d As NorthwindDataService) As Boolean
-            Dim r As Boolean = true
-            Return r
+            Return True
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Private Shared Function __Products_CanRead(ByVal d As NorthwindDataService) As Boolean
-            Dim r As Boolean = true
-            Return r
+            Return True
         End Function
         
         ''' <summary>
@@ -225,9 +221,7 @@ Public NotInheritable Class NorthwindDataService
         ''' </summary>
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Private Shared Function __Products_Single_PreprocessQuery(ByVal d As NorthwindDataService, ByVal args() As Object) As Global.System.Linq.IQueryable
-            Dim [query] As Global.System.Linq.IQueryable(Of Product) = CType(args(1),Global.System.Linq.IQueryable(Of Product))
-            
-            Return [query]
+            Return CType(args(1),Global.System.Linq.IQueryable(Of Product))
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
@@ -253,9 +247,7 @@ Public NotInheritable Class NorthwindDataService
         ''' </summary>
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Private Shared Function __Products_SingleOrDefault_PreprocessQuery(ByVal d As NorthwindDataService, ByVal args() As Object) As Global.System.Linq.IQueryable
-            Dim [query] As Global.System.Linq.IQueryable(Of Product) = CType(args(1),Global.System.Linq.IQueryable(Of Product))
-            
-            Return [query]
+            Return CType(args(1),Global.System.Linq.IQueryable(Of Product))
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
@@ -281,9 +273,7 @@ Public NotInheritable Class NorthwindDataService
         ''' </summary>
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Private Shared Function __Products_All_PreprocessQuery(ByVal d As NorthwindDataService, ByVal args() As Object) As Global.System.Linq.IQueryable
-            Dim [query] As Global.System.Linq.IQueryable(Of Product) = CType(args(0),Global.System.Linq.IQueryable(Of Product))
-            
-            Return [query]
+            Return CType(args(0),Global.System.Linq.IQueryable(Of Product))
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
@@ -310,9 +300,7 @@ Public NotInheritable Class NorthwindDataService
         ''' </summary>
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Private Shared Function __AvailableProducts_PreprocessQuery(ByVal d As NorthwindDataService, ByVal args() As Object) As Global.System.Linq.IQueryable
-            Dim [query] As Global.System.Linq.IQueryable(Of Product) = CType(args(0),Global.System.Linq.IQueryable(Of Product))
-            
-            Return [query]
+            Return CType(args(0),Global.System.Linq.IQueryable(Of Product))
         End Function
         
     End Class
