@@ -234,11 +234,11 @@ Public NotInheritable Class Product
         ''' <summary>
         ''' Reading one Shared field of PropertySetProperties runs all of that class's Shared
         ''' field initializers, so every property entry is built the first time DetailsClass
-        ''' itself is initialized. Which field is read does not matter; the local p1 exists only
-        ''' so the read has somewhere to go.
+        ''' itself is initialized. Which field is read does not matter; the local initializeEntry
+        ''' exists only so the read has somewhere to go.
         ''' </summary>
         Shared Sub New()
-            Dim p1 As EntityStorageProperty(Of Product, DetailsClass, Integer).Entry = _
+            Dim initializeEntry As EntityStorageProperty(Of Product, DetailsClass, Integer).Entry = _
                                                 PropertySetProperties.ProductID
         End Sub
 
