@@ -43,9 +43,7 @@ Public NotInheritable Class Application
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
     Public Overloads Shared ReadOnly Property Current() As Application
         Get
-            ' CType returns Nothing when the base property holds Nothing, and throws
-            ' InvalidCastException if it holds an object of another type.
-            Return CType(Global.Microsoft.LightSwitch.Framework.Server.ServerApplication(Of Application, Application.DetailsClass).Current,Application)
+            Return Global.Microsoft.LightSwitch.Framework.Server.ServerApplication(Of Application, Application.DetailsClass).Current
         End Get
     End Property
     

@@ -48,10 +48,9 @@ Public NotInheritable Class NorthwindDataService
      Global.System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.LightSwitch.BuildTasks.CodeGen", "10.0.0.0")>  _
     Private ReadOnly Property DataWorkspace() As DataWorkspace
         Get
-            ' Two casts in a row: first the details to the generic details type, then its
-            ' workspace to the application's DataWorkspace. If either object has another type,
-            ' CType throws InvalidCastException. A Nothing workspace comes back as Nothing.
-            Return CType(CType(Me.Details,Global.Microsoft.LightSwitch.Details.Framework.Base.DataServiceDetails(Of Global.LightSwitchApplication.NorthwindData, Global.LightSwitchApplication.NorthwindData.DetailsClass)).DataWorkspace,Global.LightSwitchApplication.DataWorkspace)
+            ' CType throws InvalidCastException if the workspace has another type. A Nothing
+            ' workspace comes back as Nothing.
+            Return CType(Me.Details.DataWorkspace,Global.LightSwitchApplication.DataWorkspace)
         End Get
     End Property
     
