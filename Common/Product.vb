@@ -432,11 +432,11 @@ Public NotInheritable Class Product
             Private Shared Sub _ProductID_Stub( _
                     ByVal c As DetailsCallback(Of Product.DetailsClass, _
                                 EntityStorageProperty(Of Product, Product.DetailsClass, Integer).Data), _
-                    ByVal d As Product.DetailsClass, ByVal sf As Object)
+                    ByVal d As Product.DetailsClass, ByVal state As Object)
                 ' This passes the callback this instance's DetailsClass, its private storage
-                ' field for ProductID, and sf unchanged. That lets shared code work on
+                ' field for ProductID, and state unchanged. That lets shared code work on
                 ' per-instance storage without reflection.
-                c(d, d._ProductID, sf)
+                c(d, d._ProductID, state)
             End Sub
 
             Private Shared Function _ProductID_ComputeIsReadOnly(e As Product) As Boolean
@@ -481,8 +481,8 @@ Public NotInheritable Class Product
             Private Shared Sub _ProductName_Stub( _
                     ByVal c As DetailsCallback(Of Product.DetailsClass, _
                                 EntityStorageProperty(Of Product, Product.DetailsClass, String).Data), _
-                    ByVal d As Product.DetailsClass, ByVal sf As Object)
-                c(d, d._ProductName, sf)
+                    ByVal d As Product.DetailsClass, ByVal state As Object)
+                c(d, d._ProductName, state)
             End Sub
 
             Private Shared Function _ProductName_ComputeIsReadOnly(e As Product) As Boolean
@@ -532,8 +532,8 @@ Public NotInheritable Class Product
             Private Shared Sub _SupplierID_Stub( _
                     ByVal c As DetailsCallback(Of Product.DetailsClass, _
                                 EntityStorageProperty(Of Product, Product.DetailsClass, System.Nullable(Of Integer)).Data), _
-                    ByVal d As Product.DetailsClass, ByVal sf As Object)
-                c(d, d._SupplierID, sf)
+                    ByVal d As Product.DetailsClass, ByVal state As Object)
+                c(d, d._SupplierID, state)
             End Sub
 
             Private Shared Function _SupplierID_ComputeIsReadOnly(e As Product) As Boolean
@@ -576,8 +576,8 @@ Public NotInheritable Class Product
             Private Shared Sub _CategoryID_Stub( _
                     ByVal c As DetailsCallback(Of Product.DetailsClass, _
                                 EntityStorageProperty(Of Product, Product.DetailsClass, System.Nullable(Of Integer)).Data), _
-                    ByVal d As Product.DetailsClass, ByVal sf As Object)
-                c(d, d._CategoryID, sf)
+                    ByVal d As Product.DetailsClass, ByVal state As Object)
+                c(d, d._CategoryID, state)
             End Sub
 
             Private Shared Function _CategoryID_ComputeIsReadOnly(e As Product) As Boolean
@@ -620,8 +620,8 @@ Public NotInheritable Class Product
             Private Shared Sub _QuantityPerUnit_Stub( _
                     ByVal c As DetailsCallback(Of Product.DetailsClass, _
                                 EntityStorageProperty(Of Product, Product.DetailsClass, String).Data), _
-                    ByVal d As Product.DetailsClass, ByVal sf As Object)
-                c(d, d._QuantityPerUnit, sf)
+                    ByVal d As Product.DetailsClass, ByVal state As Object)
+                c(d, d._QuantityPerUnit, state)
             End Sub
 
             Private Shared Function _QuantityPerUnit_ComputeIsReadOnly(e As Product) As Boolean
@@ -660,8 +660,8 @@ Public NotInheritable Class Product
             Private Shared Sub _UnitPrice_Stub( _
                     ByVal c As DetailsCallback(Of Product.DetailsClass, _
                                 EntityStorageProperty(Of Product, Product.DetailsClass, System.Nullable(Of Decimal)).Data), _
-                    ByVal d As Product.DetailsClass, ByVal sf As Object)
-                c(d, d._UnitPrice, sf)
+                    ByVal d As Product.DetailsClass, ByVal state As Object)
+                c(d, d._UnitPrice, state)
             End Sub
 
             Private Shared Function _UnitPrice_ComputeIsReadOnly(e As Product) As Boolean
@@ -703,8 +703,8 @@ Public NotInheritable Class Product
             Private Shared Sub _UnitsInStock_Stub( _
                     ByVal c As DetailsCallback(Of Product.DetailsClass, _
                                 EntityStorageProperty(Of Product, Product.DetailsClass, System.Nullable(Of Short)).Data), _
-                    ByVal d As Product.DetailsClass, ByVal sf As Object)
-                c(d, d._UnitsInStock, sf)
+                    ByVal d As Product.DetailsClass, ByVal state As Object)
+                c(d, d._UnitsInStock, state)
             End Sub
 
             Private Shared Function _UnitsInStock_ComputeIsReadOnly(e As Product) As Boolean
@@ -746,8 +746,8 @@ Public NotInheritable Class Product
             Private Shared Sub _UnitsOnOrder_Stub( _
                     ByVal c As DetailsCallback(Of Product.DetailsClass, _
                                 EntityStorageProperty(Of Product, Product.DetailsClass, System.Nullable(Of Short)).Data), _
-                    ByVal d As Product.DetailsClass, ByVal sf As Object)
-                c(d, d._UnitsOnOrder, sf)
+                    ByVal d As Product.DetailsClass, ByVal state As Object)
+                c(d, d._UnitsOnOrder, state)
             End Sub
 
             Private Shared Function _UnitsOnOrder_ComputeIsReadOnly(e As Product) As Boolean
@@ -789,8 +789,8 @@ Public NotInheritable Class Product
             Private Shared Sub _ReorderLevel_Stub( _
                     ByVal c As DetailsCallback(Of Product.DetailsClass, _
                                 EntityStorageProperty(Of Product, Product.DetailsClass, System.Nullable(Of Short)).Data), _
-                    ByVal d As Product.DetailsClass, ByVal sf As Object)
-                c(d, d._ReorderLevel, sf)
+                    ByVal d As Product.DetailsClass, ByVal state As Object)
+                c(d, d._ReorderLevel, state)
             End Sub
 
             Private Shared Function _ReorderLevel_ComputeIsReadOnly(e As Product) As Boolean
@@ -832,8 +832,8 @@ Public NotInheritable Class Product
             Private Shared Sub _Discontinued_Stub( _
                     ByVal c As DetailsCallback(Of Product.DetailsClass, _
                                 EntityStorageProperty(Of Product, Product.DetailsClass, Boolean).Data), _
-                    ByVal d As Product.DetailsClass, ByVal sf As Object)
-                c(d, d._Discontinued, sf)
+                    ByVal d As Product.DetailsClass, ByVal state As Object)
+                c(d, d._Discontinued, state)
             End Sub
 
             Private Shared Function _Discontinued_ComputeIsReadOnly(e As Product) As Boolean
